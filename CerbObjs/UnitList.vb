@@ -14,11 +14,11 @@ Public Class UnitList
     Private ReadOnly mUnits As New Dictionary(Of E_Units, Unit)
 
     Public Sub Initialize()
-        mUnits(E_Units.kLineDiameter) = New Unit("in", 1, 0)
-        mUnits(E_Units.kWeightPerLength) = New Unit("lb/ft", 1, 0)
-        mUnits(E_Units.kStretch) = New Unit("Kpsi", 1, 0)
-        mUnits(E_Units.kWireLineStrength) = New Unit("lb", 1, 0)
-        mUnits(E_Units.kTemperatureAbsolute) = New Unit("° F", 1.8F, 32) 'stored in °C
+        mUnits(E_Units.kLineDiameter) = New Unit("in", 1, 0, "0.000")
+        mUnits(E_Units.kWeightPerLength) = New Unit("lb/ft", 1, 0, "0.000")
+        mUnits(E_Units.kStretch) = New Unit("Kpsi", 1, 0, "0.000")
+        mUnits(E_Units.kWireLineStrength) = New Unit("lb", 1, 0, "0.000")
+        mUnits(E_Units.kTemperatureAbsolute) = New Unit("° F", 1.8F, 32, "0.0") 'stored in °C
     End Sub
 
     Default Public ReadOnly Property Item(ByVal units As E_Units) As Unit
@@ -28,20 +28,22 @@ Public Class UnitList
     End Property
 End Class
 
-'A shown unit: shown value = stored value * factor + offset, with three decimals
+'A shown unit: shown value = stored value * factor + offset, with a fixed number of decimals
 Public Class Unit
     Public ReadOnly Property ShortName As String
     Private ReadOnly mFactor As Single
     Private ReadOnly mOffset As Single
+    Private ReadOnly mFormat As String
 
-    Friend Sub New(ByVal name As String, ByVal factor As Single, ByVal offset As Single)
+    Friend Sub New(ByVal name As String, ByVal factor As Single, ByVal offset As Single, ByVal format As String)
         ShortName = name
         mFactor = factor
         mOffset = offset
+        mFormat = format
     End Sub
 
     Public Function fmt(ByVal value As Single) As String
-        Return (value * mFactor + mOffset).ToString("0.000")
+        Return (value * mFactor + mOffset).ToString(mFormat)
     End Function
 
     Public Function unfmt(ByVal text As String) As Single

@@ -89,7 +89,7 @@ Public Class WirelineEditorTests
         Assert.Equal(100.0F, CSng(saved("MaxTemperatureRating")), 3)
         Run("Default",
             Editor(Sub(f)
-                       Assert.Equal({"0.250", "2", "212.000"}, {"txtWeightInAir", "txtDrumCrushCaution", "txtMaxTempRating"}.Select(Function(n) Text(f, n)))
+                       Assert.Equal({"0.250", "2", "212.0"}, {"txtWeightInAir", "txtDrumCrushCaution", "txtMaxTempRating"}.Select(Function(n) Text(f, n)))
                        Assert.True(Find(Of CheckBox)(f, "chkMaxTempRating").Checked)
                    End Sub),
             ExitEditor)
@@ -132,5 +132,135 @@ Public Class WirelineEditorTests
         answers.Add(Reply("Save Changes?", DialogResult.No))
         Run("Default", answers.ToArray())
         Assert.Equal(0.188F, Rows().Single()("Weight"))
+    End Sub
+    <Fact>
+    Public Sub SaveAsWritesACopyUnderAnotherNameAndRefusesATooLongOne()
+        Run("Default",
+            Editor(Sub(f) Item(f, "SaveAsToolStripMenuItem").PerformClick()),
+            Choose("Save Wireline As", New String("x"c, 33)),
+            Reply("Save Wireline As", DialogResult.OK),
+            Choose("Save Wireline As", "Copy"),
+            Editor(Sub(f) Assert.Equal("Wireline Editor - Copy", f.Text)),
+            ExitEditor)
+        Assert.Equal({"Copy", "Default"}, Rows().Select(Function(r) r("wlName")))
+    End Sub
+
+    <Fact>
+    Public Sub NewRefusesAnExistingNameThenOpensTheDefaultsForEditingAndSaves()
+        Run("Default",
+            Editor(Sub(f) Item(f, "NewToolStripMenuItem").PerformClick()),
+            Choose("New Wireline", "default"),
+            Upon("New Wireline", Sub(f)
+                                     Assert.Equal("The wireline default already exists.", Message(f))
+                                     f.DialogResult = DialogResult.OK
+                                 End Sub),
+            Choose("New Wireline", "Fresh"),
+            Editor(Sub(f)
+                       Assert.Equal({"Fresh", "0.322", "0.188"}, {"txtWirelineName", "txtNomDia", "txtWeightInAir"}.Select(Function(n) Text(f, n)))
+                       Assert.False(Find(Of TextBox)(f, "txtNomDia").ReadOnly)
+                       SetText(f, "txtNomDia", "0.5")
+                       Item(f, "ToolStripBtnSave").PerformClick()
+                   End Sub),
+            ExitEditor)
+        Assert.Equal(0.5F, Rows().Single(Function(r) r("wlName") = "Fresh")("OD"))
+    End Sub
+
+    <Fact>
+    Public Sub DeleteRemovesTheCurrentWirelineAndShowsTheNextOne()
+        AddWireline("Other")
+        Dim printed As String() = Run("Default",
+            Editor(Sub(f) Item(f, "DeleteToolStripMenuItem").PerformClick()),
+            Upon("Delete Wireline", Sub(f) Click(f, "btnOK")),
+            Editor(Sub(f) Assert.Equal({"Other", "0.500"}, {"txtWirelineName", "txtWeightInAir"}.Select(Function(n) Text(f, n)))),
+            ExitEditor)
+        Assert.Equal({"Other"}, Rows().Select(Function(r) r("wlName")))
+        Assert.Equal("WLUpdated: Other", printed(1))
+    End Sub
+
+    'The names that the "..." button lists below "Recently Used Cables:"
+    Private Shared Function Recent(ByVal f As Form) As IEnumerable(Of String)
+        Return Find(Of Button)(f, "btnRecentlyUsed").ContextMenuStrip.Items.Cast(Of ToolStripItem)().Skip(1).Select(Function(i) i.Text).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub RecentlyUsedListsFourNewestFirstPicksAndClears()
+        Dim answers As New List(Of Answer)
+        For Each name As String In {"A", "B", "C", "D", "A"}
+            AddWireline(name)
+            answers.Add(Editor(Sub(f) Item(f, "OpenToolStripMenuItem").PerformClick()))
+            answers.Add(Choose("Open Wireline", name))
+        Next
+        answers.Add(Editor(Sub(f)
+                               Assert.Equal({"A", "D", "C", "B"}, Recent(f))
+                               Find(Of Button)(f, "btnRecentlyUsed").ContextMenuStrip.Items.Cast(Of ToolStripItem)().Single(Function(i) i.Text = "C").PerformClick()
+                           End Sub))
+        answers.Add(Editor(Sub(f)
+                               Assert.Equal("Wireline Editor - C", f.Text)
+                               Press(f, Keys.Control Or Keys.Shift Or Keys.F7)
+                           End Sub))
+        answers.Add(Reply("Clear MRU", DialogResult.Yes))
+        answers.Add(Editor(Sub(f) Assert.Empty(Recent(f))))
+        answers.Add(ExitEditor)
+        Run("Default", answers.ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub ExitWithUnsavedChangesAsksCancelStaysNoDropsYesSaves()
+        Dim change As Answer = Editor(Sub(f)
+                                          Click(f, "btnEdit")
+                                          SetText(f, "txtWeightInAir", "0.3")
+                                          Click(f, "btnOK")
+                                      End Sub)
+        Run("Default", change, Reply("Save Changes?", DialogResult.Cancel),
+            Editor(Sub(f) Item(f, "ToolStripBtnExit").PerformClick()), Reply("Save Changes?", DialogResult.No))
+        Assert.Equal(0.188F, Rows().Single()("Weight"))
+        Run("Default", change, Reply("Save Changes?", DialogResult.Yes))
+        Assert.Equal(0.3F, Rows().Single()("Weight"))
+    End Sub
+
+    <Fact>
+    Public Sub AWirelineThatIsNotEditableSaysSoAndIsSavedAsACopy()
+        AddWireline("Fixed", editable:=False)
+        Run("Fixed",
+            Editor(Sub(f) Click(f, "btnEdit")),
+            Reply("Wireline Edit", DialogResult.OK),
+            Editor(Sub(f) Press(f, Keys.Control Or Keys.Shift Or Keys.F8)),
+            Upon("Editable Status...", Sub(f)
+                                           Assert.Equal("Wireline Fixed is not editable!  ", Message(f))
+                                           f.DialogResult = DialogResult.OK
+                                       End Sub),
+            Editor(Sub(f) Press(f, Keys.Control Or Keys.S)),
+            Choose("Save Wireline As", "Mine"),
+            Editor(Sub(f) Press(f, Keys.Control Or Keys.Shift Or Keys.F8)),
+            Upon("Editable Status...", Sub(f)
+                                           Assert.Equal("Wireline Mine is editable.  ", Message(f))
+                                           f.DialogResult = DialogResult.OK
+                                       End Sub),
+            ExitEditor)
+        Assert.Equal({False, True}, Rows().Where(Function(r) r("wlName") <> "Default").Select(Function(r) CBool(r("Editable"))))
+    End Sub
+
+    <Fact>
+    Public Sub UsersGuideThatIsMissingSaysItCannotBeFound()
+        Run("Default",
+            Editor(Sub(f) Item(f, "UserToolStripMenuItem").PerformClick()),
+            Reply("File Not Found", DialogResult.OK),
+            ExitEditor)
+    End Sub
+
+    <Fact>
+    Public Sub NameExistsFindsANameInTheTableAlsoWithAnApostrophe()
+        AddWireline("O'Neil")
+        Dim editor As New ZenneNex.WirelineEditor
+        Assert.True(editor.NameExists(DataPath, "wireline", "wlName", "Default"))
+        Assert.True(editor.NameExists(DataPath, "wireline", "wlName", "O'Neil"))
+        Assert.False(editor.NameExists(DataPath, "wireline", "wlName", "O'Brien"))
+    End Sub
+
+    <Fact>
+    Public Sub AnErrorInALoadReachesTheLog()
+        IO.File.Delete(DataPath)
+        Run("Default", ExitEditor)
+        Assert.Contains("[Error loading Wireline data]", IO.File.ReadAllText(LogPath))
     End Sub
 End Class
