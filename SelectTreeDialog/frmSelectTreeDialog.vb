@@ -45,6 +45,7 @@ Public Class frmSelectTreeDialog
         End Select
         'a name is typed only for a new wireline or a save as; otherwise it is picked in the tree
         txtName.ReadOnly = FileFunction = E_TreeDialogFileFunctions.kWirelineDialogOpenFile OrElse FileFunction = E_TreeDialogFileFunctions.kWirelineDialogDeleteCurrentFile
+        If Not txtName.ReadOnly Then Me.ActiveControl = txtName
 
         Dim root As TreeNode = tvwFiles.Nodes.Add("Wirelines")
         Dim db As DAO.Database = New DAO.DBEngine().OpenDatabase(mDataPath, False, True)
