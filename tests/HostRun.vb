@@ -10,7 +10,7 @@ Public MustInherit Class HostRun
     Protected ReadOnly DataPath As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Cerberus.xml")
     Protected ReadOnly LogPath As String = IO.Path.ChangeExtension(IniPath, ".log")
 
-    'The one UI thread of the tests: Mono's windows don't outlive the thread that made them
+    'The one UI thread of the tests: under Mono a window belongs to the thread that made it
     Private Shared ReadOnly UiWork As New Concurrent.BlockingCollection(Of Action)
     Private Shared ReadOnly UiThread As Thread = StartUiThread()
 
