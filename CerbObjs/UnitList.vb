@@ -47,6 +47,6 @@ Public Class Unit
     End Function
 
     Public Function unfmt(ByVal text As String) As Single
-        Return (CSng(text) - mOffset) / mFactor
+        Return (If(IsNumeric(text), CSng(text), CSng(Val(text))) - mOffset) / mFactor
     End Function
 End Class

@@ -96,7 +96,7 @@ Public MustInherit Class HostRun
             End Sub)
         ended.Wait(60000)
         System.Console.SetOut(console)
-        Assert.True(ended.IsSet, "The example did not end")
+        Assert.True(ended.IsSet, "The example did not end after " & If(failure Is Nothing, "no failure", failure.ToString()))
         If failure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(failure).Throw()
         Assert.Empty(pending.Select(Function(a) a.Title))
         Return printed.ToString().Split(New String() {Environment.NewLine}, StringSplitOptions.RemoveEmptyEntries)
@@ -134,6 +134,15 @@ Public MustInherit Class HostRun
         GetType(Control).GetMethod("OnKeyPress", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, {e})
         Return Not e.Handled
     End Function
+
+    'Types into a text box as the user does: a click in it, then key by key
+    Protected Shared Sub TypeInto(ByVal form As Form, ByVal name As String, ByVal text As String)
+        Dim box As TextBox = Find(Of TextBox)(form, name)
+        box.Focus()
+        For Each c As Char In text
+            If Typed(box, c) Then box.AppendText(c)
+        Next
+    End Sub
 
     'The error that the editor's ErrorProvider1 flags the control with
     Protected Shared Function Flag(ByVal form As Form, ByVal name As String) As String

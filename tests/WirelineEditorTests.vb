@@ -81,18 +81,29 @@ Public Class WirelineEditorTests
                        Click(f, "btnUseDefaults")
                        Find(Of CheckBox)(f, "chkMaxTempRating").Checked = True
                        SetText(f, "txtMaxTempRating", "212")
+                       TypeInto(f, "txtWeightInWater", ".5")
                        Press(f, Keys.Control Or Keys.S)
                    End Sub),
             ExitEditor)
         Dim saved As DataRow = Rows().Single()
         Assert.Equal(0.25F, saved("Weight"))
+        Assert.Equal(0.5F, saved("WeightInWater"))
         Assert.Equal(100.0F, CSng(saved("MaxTemperatureRating")), 3)
         Run("Default",
             Editor(Sub(f)
-                       Assert.Equal({"0.250", "2", "212.0"}, {"txtWeightInAir", "txtDrumCrushCaution", "txtMaxTempRating"}.Select(Function(n) Text(f, n)))
+                       Assert.Equal({"0.250", "0.500", "2", "212.0"}, {"txtWeightInAir", "txtWeightInWater", "txtDrumCrushCaution", "txtMaxTempRating"}.Select(Function(n) Text(f, n)))
                        Assert.True(Find(Of CheckBox)(f, "chkMaxTempRating").Checked)
+                       Click(f, "btnEdit")
+                       SetText(f, "txtNomDia", "")
+                       TypeInto(f, "txtNomDia", "1.2.")
+                       f.SelectNextControl(f.ActiveControl, True, True, True, True) 'Tab
                    End Sub),
-            ExitEditor)
+            Editor(Sub(f)
+                       Assert.Equal("There may be a formatting error.  Please check.  ", Flag(f, "txtNomDia"))
+                       Assert.Contains("[Validating]", IO.File.ReadAllText(LogPath))
+                       SetText(f, "txtNomDia", "0.322")
+                   End Sub),
+            ExitEditor, Reply("Save Changes?", DialogResult.No))
     End Sub
 
     <Fact>

@@ -18,6 +18,7 @@ Public Module Program
         Else
             Editor.ShowDialogFromVB6()
         End If
+        Editor.Dispose()
     End Sub
 
     Private Sub Editor_WLUpdated(ByVal Wireline As CerbObjs.WirelineClass) Handles Editor.WLUpdated
