@@ -102,7 +102,7 @@ Public Class WirelineEditor
         End If
         If Not mSelectWLOnly Then Me.ShowDialog(New CerbObjs.ProcessWindowWrapper)
 
-        RaiseEvent WLClosed(wlc)
+        If mSelectWLOnly Then RaiseEvent WLClosed(wlc) 'else FormClosed has raised it
     End Sub
 
     Private Sub InitializeMembers()
@@ -387,11 +387,17 @@ Public Class WirelineEditor
             If wlname <> wlc.WLName Then
                 MessageBox.Show(wlname + " not found.  Select another wireline.", "Wireline Select", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 m_MruList.Remove(wlname)
+                If wlname <> "" Then mWirelineName = wlc.WLName 'the wireline still held keeps its name, so that a save doesn't write it under the missing one; "" is left after the last one is deleted
+                txtWirelineName.Text = mWirelineName
+                Loading = False
                 Exit Sub
             End If
             RaiseEvent WLUpdated(wlc)
         Catch ex
             mController.ErrNotice(ex, TALTARENErrorInfo.E_Error_Level.kLog, "[Error loading Wireline data]")
+            mWirelineName = wlc.WLName
+            txtWirelineName.Text = mWirelineName
+            Loading = False
             Exit Sub
         End Try
         Call CerbObjs.Api.WriteIniString("Cerberus", "Selected Wireline", wlname, CerbObjs.GL.CerberusIniFile)

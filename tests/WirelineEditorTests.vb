@@ -22,7 +22,7 @@ Public Class WirelineEditorTests
                                     {"lblNomDiaUnit", "lblWeightInAirUnit", "lblStretchCoeffUnit", "lblBreakingStrengthUnit", "lblMaxTempRatingUnit"}.Select(Function(n) Text(f, n)))
                    End Sub),
             ExitEditor)
-        Assert.Equal({"WLUpdated: Default", "WLClosed: Default", "WLClosed: Default"}, printed)
+        Assert.Equal({"WLUpdated: Default", "WLClosed: Default"}, printed)
     End Sub
 
     <Fact>
@@ -39,7 +39,7 @@ Public Class WirelineEditorTests
     <Fact>
     Public Sub StartWithNoNameSelectsFirstCancelShowsNothingSelectOnlyHandsBackTheChoice()
         AddWireline("Other")
-        Assert.Equal({"WLUpdated: Other", "WLUpdated: Other", "WLClosed: Other", "WLClosed: Other"},
+        Assert.Equal({"WLUpdated: Other", "WLUpdated: Other", "WLClosed: Other"},
                      Run("", Choose("Open Wireline", "Other"), Editor(Sub(f) Assert.Equal("0.500", Text(f, "txtWeightInAir"))), ExitEditor))
         Assert.Empty(Run("", Reply("Open Wireline", DialogResult.Cancel)))
         Assert.Equal({"WLUpdated: Other", "WLClosed: Other"}, Run("--select-only", Choose("Open Wireline", "Other")))
@@ -66,7 +66,7 @@ Public Class WirelineEditorTests
             Editor(Sub(f) Click(f, "btnSelectWireline")),
             Choose("Open Wireline", "Default"),
             ExitEditor)
-        Assert.Equal({"WLUpdated: Default", "WLUpdated: Other", "WLUpdated: Default", "WLClosed: Default", "WLClosed: Default"}, printed)
+        Assert.Equal({"WLUpdated: Default", "WLUpdated: Other", "WLUpdated: Default", "WLClosed: Default"}, printed)
         Assert.Contains("Selected Wireline=Default", IO.File.ReadAllLines(IniPath))
     End Sub
 
@@ -207,12 +207,26 @@ Public Class WirelineEditorTests
                            End Sub))
         answers.Add(Editor(Sub(f)
                                Assert.Equal("Wireline Editor - C", f.Text)
+                               Dim ds As New DataSet 'B is deleted by another user
+                               ds.ReadXml(DataPath)
+                               ds.Tables("wireline").Select("wlName = 'B'").Single().Delete()
+                               ds.WriteXml(DataPath, XmlWriteMode.WriteSchema)
+                               Find(Of Button)(f, "btnRecentlyUsed").ContextMenuStrip.Items.Cast(Of ToolStripItem)().Single(Function(i) i.Text = "B").PerformClick()
+                           End Sub))
+        answers.Add(Reply("Wireline Select", DialogResult.OK))
+        answers.Add(Editor(Sub(f)
+                               Assert.Equal("C", Text(f, "txtWirelineName"))
+                               Click(f, "btnEdit")
+                               SetText(f, "txtWeightInAir", "0.3")
+                               Press(f, Keys.Control Or Keys.S)
                                Press(f, Keys.Control Or Keys.Shift Or Keys.F7)
                            End Sub))
         answers.Add(Reply("Clear MRU", DialogResult.Yes))
         answers.Add(Editor(Sub(f) Assert.Empty(Recent(f))))
         answers.Add(ExitEditor)
         Run("Default", answers.ToArray())
+        Assert.Equal({"A", "C", "D", "Default"}, Rows().Select(Function(r) r("wlName")))
+        Assert.Equal(0.3F, Rows()(1)("Weight"))
     End Sub
 
     <Fact>
@@ -270,6 +284,23 @@ Public Class WirelineEditorTests
 
     <Fact>
     Public Sub AnErrorInALoadReachesTheLog()
+        AddWireline("Other")
+        Dim good As String = IO.File.ReadAllText(DataPath)
+        Run("Default",
+            Editor(Sub(f) Item(f, "OpenToolStripMenuItem").PerformClick()),
+            Upon("Open Wireline", Sub(f)
+                                      IO.File.WriteAllText(DataPath, "unreadable")
+                                      Choose("", "Other").Act(f)
+                                  End Sub),
+            Editor(Sub(f)
+                       IO.File.WriteAllText(DataPath, good)
+                       Assert.Equal("Default", Text(f, "txtWirelineName"))
+                       Click(f, "btnEdit")
+                       SetText(f, "txtWeightInAir", "0.3")
+                       Press(f, Keys.Control Or Keys.S)
+                   End Sub),
+            ExitEditor)
+        Assert.Equal({0.3F, 0.5F}, Rows().Select(Function(r) r("Weight")))
         IO.File.Delete(DataPath)
         Run("Default", ExitEditor)
         Assert.Contains("[Error loading Wireline data]", IO.File.ReadAllText(LogPath))
