@@ -590,8 +590,6 @@ Public Class WirelineEditor
 
     Private Sub TextBox_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtDrumCrushCaution.KeyDown, txtDrumCrushWarning.KeyDown, txtMaxTempRating.KeyDown, txtNomDia.KeyDown, txtBreakingStrength.KeyDown, txtStretchCoeff.KeyDown, txtWeightInWater.KeyDown, txtWeightInAir.KeyDown
         ' force validation check when an enter is pressed during a data entry for a textbox.
-        Dim tb As TextBox
-        tb = CType(sender, TextBox)
         If e.KeyCode = Keys.Enter Then
             TextBox_Validating(sender, New System.ComponentModel.CancelEventArgs())
             e.Handled = True
